@@ -31,6 +31,7 @@ ErrorHandler:
     Private Sub MnuTool_Exit_Click(sender As Object, e As EventArgs) Handles MnuTool_Exit.Click
         On Error GoTo ErrorHandler
 
+        NotifyIcon1.Visible = False
         Application.Exit()
 
         Exit Sub
@@ -296,12 +297,12 @@ ErrorHandler:
 
             intLinkReqType = Get_KarteBackupLinkReqCmdToReqType(strLinkReqCmd)
             If intLinkReqType = 1 Then
-                intLogMethodType = eumLogMethodType.SendKarteBackupTaskStatus
+                intLogMethodType = enKARTE_BACKUP_LOG_METHOD_TYPE.algRESPONCE_BACKUP_TASKS
             End If
         End With
 
         If Check_BackupFolderPath(strBackupFolderPath) = "" Then
-            intMethodStatus = eumApiMethodStatus.ErrorException
+            intMethodStatus = enKARTE_BACKUP_LOG_API_METHOD_STATUS_CODE.oscERROR
             strApiResultMessage = "バックアップ先フォルダの接続(参照)に失敗しました"
             strReqReceiveApiCallBack = True
             intBackupFolderErrMode = 1
@@ -336,7 +337,7 @@ ErrorHandler:
                 End If
             End With
 
-            intMethodStatus = eumApiMethodStatus.RecvLinkCmdResponce
+            intMethodStatus = enKARTE_BACKUP_LOG_API_METHOD_STATUS_CODE.oscRESPONSE
             strApiResultMessage = "処理件数: " & Format(intBackupTaskCount, "#,##0") & "件"
             With clsKarteBackupLogs
                 .dtLog_ApiMethodStatus(i) = intMethodStatus

@@ -186,7 +186,7 @@ ErrHandle:
             Exit Function
         End If
 
-        If Strings.Right(Me.Txt_BellatraSvrHostUrl.Text, 6) <> "/BELLATRA/" Then
+        If Strings.Right(Me.Txt_BellatraSvrHostUrl.Text, 10) <> "/BELLATRA/" Then
             MsgBox("[AHISサーバーURL]の最後は必ず「/BELLATRA/」を設定する必要があります。", MsgBoxStyle.Exclamation, "エラーメッセージ")
             Me.Txt_BellatraSvrHostUrl.Focus()
             Return False

@@ -144,10 +144,6 @@ Module Mod_Common
     fmc.Visible = False
     fmc.ShowDialog()
 
-    ' ShowDialog blocks until the main form closes; Application.Run then keeps a message loop
-    ' alive with no form until Application.Exit or ExitThread is called.
-    Application.Run()
-
     Exit Sub
 
 Frm_Load_Err:
