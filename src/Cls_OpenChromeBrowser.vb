@@ -19,13 +19,13 @@ Friend Class Cls_OpenChromeBrowser
         Dim strArgs As String
         Dim strFilePath As String = ""
 
-        strArgs = "--user-data-dir=""" & udtKarteBackupOption.strChromeProfileFolderPath & """" &
+        strArgs = "--user-data-dir=" & Quote_Arg(udtKarteBackupOption.strChromeProfileFolderPath) &
                   " --window-position=" & pmMvSize_X & "," & pmMvSize_Y &
                   " --window-size=" & pmMvSize_Width & "," & pmMvSize_Height
         If bolPmNewWindow Then
             strArgs = strArgs & " --new-window"
         End If
-        strArgs = strArgs & " """ & strPmUrl & """"
+        strArgs = strArgs & " " & Quote_Arg(strPmUrl)
 
         If strPmFileName <> "" Then
             '前回の残りファイルは待機の対象外
@@ -34,7 +34,7 @@ Friend Class Cls_OpenChromeBrowser
         End If
 
         Try
-            Process.Start(New ProcessStartInfo("chrome.exe", strArgs) With {.UseShellExecute = True})
+            Process.Start(New ProcessStartInfo("chrome.exe", strArgs) With {.UseShellExecute = False})
         Catch ex As Exception
             Return enKARTE_BACKUP_CMD_RET_CODE.ocarcERR_CHROME_NOT_FILE
         End Try
@@ -51,5 +51,10 @@ Friend Class Cls_OpenChromeBrowser
         End If
 
         Return enKARTE_BACKUP_CMD_RET_CODE.ocarcSUCCESS
+    End Function
+
+    '引数を "" で囲む (末尾の \ が " をエスケープしないよう二重にする)
+    Private Function Quote_Arg(strPmArg As String) As String
+        Return """" & strPmArg & IIf(strPmArg.EndsWith("\"), "\", "") & """"
     End Function
 End Class

@@ -48,7 +48,7 @@ Partial Class Frm_LinkLogStatus
         'Col_LogMethodType
         '
         Me.Col_LogMethodType.Text = "種別"
-        Me.Col_LogMethodType.Width = 180
+        Me.Col_LogMethodType.Width = 230
         '
         'Col_ApiMethodStatus
         '

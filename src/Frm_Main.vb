@@ -31,13 +31,17 @@ ErrorHandler:
     Private Sub MnuTool_Exit_Click(sender As Object, e As EventArgs) Handles MnuTool_Exit.Click
         On Error GoTo ErrorHandler
 
-        NotifyIcon1.Visible = False
         Application.Exit()
 
         Exit Sub
 
 ErrorHandler:
         Call ShowMsg_OnError(Err.Number, Err.Description, "MnuTool_Exit_Click")
+    End Sub
+
+    Private Sub Frm_Main_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+        'トレイアイコンは終了前に外す
+        NotifyIcon1.Visible = False
     End Sub
 
     Private Sub MnuTool_Version_Click(sender As Object, e As EventArgs) Handles MnuTool_Version.Click
