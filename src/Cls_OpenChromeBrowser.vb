@@ -55,6 +55,6 @@ Friend Class Cls_OpenChromeBrowser
 
     '引数を "" で囲む (末尾の \ が " をエスケープしないよう二重にする)
     Private Function Quote_Arg(strPmArg As String) As String
-        Return """" & strPmArg & IIf(strPmArg.EndsWith("\"), "\", "") & """"
+        Return """" & strPmArg & IIf(Right(strPmArg, 1) = "\", "\", "") & """"
     End Function
 End Class
