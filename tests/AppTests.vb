@@ -40,7 +40,7 @@ Public Class AppTests
                     frm.MnuTool_CheckUpdatePatch.PerformClick()                 'いいえ
                     answers.AddRange(answerNo.Texts)
                 End Using
-                IO.File.Copy(IO.Path.Combine(RepoDir, "tests", "ChromeRecorder", "bin", "Debug", "net48", "chrome.exe"),
+                IO.File.Copy(IO.Path.Combine(RecorderDir, "chrome.exe"),
                              IO.Path.Combine(strPatchDir, "EvteNorPatch.exe"))
                 Process.Start("chmod", "+x " & IO.Path.Combine(strPatchDir, "EvteNorPatch.exe")).WaitForExit()
                 Using answerYes As New MsgBoxAnswerer(True)

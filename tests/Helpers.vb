@@ -5,6 +5,7 @@ Imports System.Threading
 
 Module Helpers
     Public ReadOnly RepoDir As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", ".."))
+    Public ReadOnly RecorderDir As String = IO.Path.Combine(RepoDir, "tests", "ChromeRecorder", "bin", "Debug", "net48")   'chrome.exe that records its arguments
 
     Public Function NewTempDir() As String
         Dim strDir As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())

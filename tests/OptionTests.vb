@@ -55,7 +55,7 @@ Public Class OptionTests
     Public Sub BrowserCheck_StartsChromeWithTheProfileWindowAndPath()
         Dim strRecord As String = IO.Path.Combine(NewTempDir(), "record.txt")
         Environment.SetEnvironmentVariable("CHROME_RECORD", strRecord)
-        UseChrome(IO.Path.Combine(RepoDir, "tests", "ChromeRecorder", "bin", "Debug", "net48"))
+        UseChrome(RecorderDir)
         udtKarteBackupOption.strChromeProfileFolderPath = "C:\chrome\user9\"
 
         Using frm As New Frm_Option
@@ -82,7 +82,7 @@ Public Class OptionTests
         End Try
 
         Environment.SetEnvironmentVariable("CHROME_RECORD", IO.Path.Combine(NewTempDir(), "record.txt"))
-        UseChrome(IO.Path.Combine(RepoDir, "tests", "ChromeRecorder", "bin", "Debug", "net48"))
+        UseChrome(RecorderDir)
         Assert.NotEqual(enKARTE_BACKUP_CMD_RET_CODE.ocarcSUCCESS,
                         New Cls_OpenChromeBrowser().CreateNewProcess_ChromeOpenUrl(Nothing, "http://127.0.0.1:9/", "karte.pdf", 1, False))
     End Sub
