@@ -34,7 +34,7 @@ Friend Class Cls_OpenChromeBrowser
         End If
 
         Try
-            Process.Start(New ProcessStartInfo("chrome.exe", strArgs) With {.UseShellExecute = False})
+            Process.Start("chrome.exe", strArgs)
         Catch ex As Exception
             Return enKARTE_BACKUP_CMD_RET_CODE.ocarcERR_CHROME_NOT_FILE
         End Try

@@ -29,10 +29,11 @@ Module Helpers
         Return True
     End Function
 
-    ''' <summary>Puts the chrome.exe of the folder first on PATH for the processes the program starts.</summary>
+    ''' <summary>Makes a new working folder that holds the folder's chrome.exe, where the program's
+    ''' shell execute finds it under Mono.</summary>
     Public Sub UseChrome(folder As String)
-        Dim strPath As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", folder & IO.Path.PathSeparator & strPath)
+        Environment.CurrentDirectory = NewTempDir()
+        IO.File.Copy(IO.Path.Combine(folder, "chrome.exe"), "chrome.exe")
     End Sub
 
     ''' <summary>Answers every message box shown on this thread while it runs, with its first

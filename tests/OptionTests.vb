@@ -70,16 +70,11 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub Chrome_NotOnPathOrNoFileInTime_IsAnError()
-        Dim strPath As String = Environment.GetEnvironmentVariable("PATH")
+    Public Sub Chrome_NotFoundOrNoFileInTime_IsAnError()
         bellatraDownloadFolderPath = NewTempDir()
-        Try
-            Environment.SetEnvironmentVariable("PATH", NewTempDir())
-            Assert.Equal(enKARTE_BACKUP_CMD_RET_CODE.ocarcERR_CHROME_NOT_FILE,
-                         New Cls_OpenChromeBrowser().CreateNewProcess_ChromeOpenUrl(Nothing, "http://127.0.0.1:9/", "", 0, False))
-        Finally
-            Environment.SetEnvironmentVariable("PATH", strPath)
-        End Try
+        Environment.CurrentDirectory = NewTempDir()
+        Assert.Equal(enKARTE_BACKUP_CMD_RET_CODE.ocarcERR_CHROME_NOT_FILE,
+                     New Cls_OpenChromeBrowser().CreateNewProcess_ChromeOpenUrl(Nothing, "http://127.0.0.1:9/", "", 0, False))
 
         Environment.SetEnvironmentVariable("CHROME_RECORD", IO.Path.Combine(NewTempDir(), "record.txt"))
         UseChrome(RecorderDir)

@@ -6,7 +6,7 @@ cd "$(dirname "$0")/.."
 for p in stubs/chrome/chrome.vbproj stubs/ahis/AhisServer.vbproj tests/ChromeRecorder/ChromeRecorder.vbproj tests/EvteNor.Tests.vbproj; do
   dotnet build -nologo -v q "$p"
 done
-chmod +x stubs/chrome/bin/Debug/net48/chrome.exe tests/ChromeRecorder/bin/Debug/net48/chrome.exe
+chmod +x tests/ChromeRecorder/bin/Debug/net48/chrome.exe
 runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 export HOME="$(mktemp -d)/Documents"
 mkdir -p "$HOME"
