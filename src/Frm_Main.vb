@@ -59,7 +59,7 @@ ErrorHandler:
         On Error GoTo ErrorHandler
         Call clsKarteBackupLogs.Clear_LinkLogs()
 
-        If udtKarteBackupOption.strBellatraSvrHostUrl = "" Then
+        If udtKarteBackupOption.strBellatraSvrHostUrl = "" Or udtKarteBackupOption.strBellatraSvrHostUrl = "https://" Then  '未設定 (レジストリに無い場合は "https://")
             If MsgBox("[オプション設定]を今すぐ設定しますか?", vbYesNo + vbQuestion, "確認メッセージ") <> vbYes Then
                 Exit Sub
             End If

@@ -1,12 +1,15 @@
 Public Class AppTests
     <Fact>
-    Public Sub Exit_EndsSubMain()
+    Public Sub FirstStart_AsksForTheOptions_AndExitEndsSubMain()
         Dim menuTexts As String() = Nothing
+        Dim startTexts As New List(Of String)
+        My.Computer.Registry.CurrentUser.DeleteSubKeyTree("Software\EvteNor", False)
         Dim bolEnded As Boolean = RunMain(Sub(frm)
                                               menuTexts = frm.ConMenu_App.Items.OfType(Of ToolStripMenuItem)().Select(Function(m) m.Text).ToArray()
                                               frm.MnuTool_Exit.PerformClick()
-                                          End Sub)
+                                          End Sub, startTexts:=startTexts)
 
+        Assert.Equal({"[オプション設定]を今すぐ設定しますか?"}, startTexts)
         Assert.Equal({"連携ログステータス...", "オプション設定...", "更新プログラムの確認...", "バージョン情報...", "終了(&X)"}, menuTexts)
         Assert.True(bolEnded, "Sub Main did not end after 終了")
     End Sub

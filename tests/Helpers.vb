@@ -63,17 +63,22 @@ Module Helpers
         End Sub
     End Class
 
-    ''' <summary>Runs the program's Sub Main on its own thread; once its main form is idle, hands
-    ''' it to the action. Returns whether Sub Main ended within the seconds.</summary>
-    Public Function RunMain(action As Action(Of Frm_Main), Optional seconds As Integer = 30) As Boolean
+    ''' <summary>Runs the program's Sub Main on its own thread, answering No to what it asks at
+    ''' start (the texts go to startTexts); once its main form is idle, hands it to the action.
+    ''' Returns whether Sub Main ended within the seconds.</summary>
+    Public Function RunMain(action As Action(Of Frm_Main), Optional seconds As Integer = 30, Optional startTexts As List(Of String) = Nothing) As Boolean
         Dim mainForm As Frm_Main = Nothing
+        Dim startAnswer As MsgBoxAnswerer = Nothing
         Dim handler As EventHandler = Sub()
                                           mainForm = Application.OpenForms.OfType(Of Frm_Main)().FirstOrDefault()
-                                          If mainForm Is Nothing Then Return
+                                          If mainForm Is Nothing OrElse Application.OpenForms.Cast(Of Form)().Any(Function(f) f.GetType().Name = "MessageBoxForm") Then Return
                                           RemoveHandler Application.Idle, handler
+                                          startAnswer.Dispose()
+                                          If startTexts IsNot Nothing Then startTexts.AddRange(startAnswer.Texts)
                                           action(mainForm)
                                       End Sub
         Dim thMain As New Thread(Sub()
+                                     startAnswer = New MsgBoxAnswerer
                                      AddHandler Application.Idle, handler
                                      Mod_Common.Main()
                                  End Sub)
