@@ -212,9 +212,20 @@ ErrorHandler:
 
         Dim rcvText As String = Encoding.UTF8.GetString(rcvByte)
 
-        bolManRcvCmdRunTmrStartFlag = True
-        strManRcvCmdMsgText = rcvText
-        colCmdQueueEvents.Add(strManRcvCmdMsgText)
+        'コマンドはAHISサーバーから送られたもののみ受け付ける
+        Dim bolFromSvr As Boolean = False
+        Try
+            bolFromSvr = Dns.GetHostAddresses(New Uri(udtKarteBackupOption.strBellatraSvrHostUrl).Host).Contains(endPoint.Address)
+        Catch ex As Exception
+        End Try
+
+        If bolFromSvr Then
+            bolManRcvCmdRunTmrStartFlag = True
+            strManRcvCmdMsgText = rcvText
+            SyncLock colCmdQueueEvents
+                colCmdQueueEvents.Add(strManRcvCmdMsgText)
+            End SyncLock
+        End If
 
         udpClient.BeginReceive(New AsyncCallback(AddressOf ReceiveCallback), udpClient)
     End Sub
@@ -238,11 +249,15 @@ ErrorHandler:
 
         Dim i As Integer
         For i = colCmdQueueEvents.Count - 1 To 0 Step -1
-            strRcvStr = colCmdQueueEvents(i)
+            SyncLock colCmdQueueEvents
+                strRcvStr = colCmdQueueEvents(i)
+            End SyncLock
 
             Call cmdRequestKarteBackup(strRcvStr, intCmdSeqNo)
 
-            colCmdQueueEvents.Remove(strRcvStr)
+            SyncLock colCmdQueueEvents
+                colCmdQueueEvents.Remove(strRcvStr)
+            End SyncLock
             intCmdSeqNo = intCmdSeqNo + 1
 
             If bolRet Then

@@ -47,8 +47,13 @@ Public Class LinkTests
             Assert.True(WaitFor(Function() ahisOut.Where(Function(l) l.EndsWith(" done")).Count() = 2), String.Join(vbLf, ahisOut))
             Assert.Equal("88", clsKarteBackupLogs.dtLog_LinkLgUsId(1))
 
+            Using udpOther As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Parse("127.0.0.2"), 0))   'AHISサーバーでないホスト
+                Dim bytCmd As Byte() = Text.Encoding.UTF8.GetBytes("linkreqcmd=post/kartebackuptasks&lguserid=99&explinkdata=")
+                udpOther.Send(bytCmd, bytCmd.Length, New Net.IPEndPoint(Net.IPAddress.Loopback, 12051))
+            End Using
             clsUrlScheme.cmdBellatraUrlScheme_BackupKarteTasksEvent(frm, False)
             Assert.True(WaitFor(Function() LogMessages().Contains("処理件数: 0件")), String.Join(vbLf, ahisOut))
+            Assert.DoesNotContain("99", clsKarteBackupLogs.dtLog_LinkLgUsId.Take(CInt(clsKarteBackupLogs.pmLogCount)))
 
             IO.File.WriteAllText(IO.Path.Combine(strKarteDir, "karteC.pdf"), "C")
             udtKarteBackupOption.strBackupFolderPath = IO.Path.Combine(strBackupDir, "missing") & "\"
