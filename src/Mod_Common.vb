@@ -197,14 +197,13 @@ ShowMsg_OnError_Err:
 
     Dim strDirectoryPath As String = ""
 
-    strDirectoryPath = System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+    strDirectoryPath = System.Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)
 
     Dim searchMode As String = "Downloads"
 
-    ' Cuts the last 9 characters, the length of "Documents", and appends "Downloads", so
-    ' C:\Users\name\Documents becomes C:\Users\name\Downloads. This holds only when Documents sits
-    ' directly under the profile with that name. On any error the result is Nothing.
-    Return Mid(strDirectoryPath, 1, Len(strDirectoryPath) - 9) + searchMode
+    ' The Downloads folder under the user's profile, e.g. C:\Users\name\Downloads, wherever the
+    ' Documents folder lives. On any error the result is Nothing.
+    Return IO.Path.Combine(strDirectoryPath, searchMode)
 
 ExceptErr:
 

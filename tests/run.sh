@@ -8,6 +8,5 @@ for p in stubs/chrome/chrome.vbproj stubs/ahis/AhisServer.vbproj tests/ChromeRec
 done
 chmod +x tests/ChromeRecorder/bin/Debug/net48/chrome.exe
 runner="$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
-export HOME="$(mktemp -d)/Documents"
-mkdir -p "$HOME"
+export HOME="$(mktemp -d)"
 xvfb-run -a mono "$runner" tests/bin/Debug/net48/EvteNor.Tests.dll "$@"

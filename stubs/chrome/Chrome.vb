@@ -1,6 +1,6 @@
 ' Stand-in for Google Chrome (chrome.exe), a host program that is not rebuilt here.
 ' It prints the arguments of each call; for an http URL it fetches it, and where the answer is an
-' attachment it saves it under its file name in the Downloads folder beside the Documents folder,
+' attachment it saves it under its file name in the Downloads folder under the user's profile,
 ' as the program computes it. It does not render anything and keeps no profile.
 Imports System.IO
 Imports System.Net
@@ -20,8 +20,7 @@ Module Chrome
                 Dim disposition As String = client.ResponseHeaders("Content-Disposition")
                 If disposition IsNot Nothing AndAlso disposition.StartsWith("attachment") Then
                     Dim fileName As String = Path.GetFileName(New Mime.ContentDisposition(disposition).FileName)
-                    Dim documents As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-                    Dim downloads As String = Path.Combine(Path.GetDirectoryName(documents.TrimEnd(Path.DirectorySeparatorChar)), "Downloads")
+                    Dim downloads As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Downloads")
                     Directory.CreateDirectory(downloads)
                     'ダウンロード中は別名で書き、終わってから名前を付ける
                     File.WriteAllBytes(Path.Combine(downloads, fileName & ".crdownload"), body)
