@@ -371,6 +371,8 @@ ErrorHandler:
         Return True
 
 ErrorHandler:
+        clsKarteBackupLogs.Add_LinkLog(enKARTE_BACKUP_LOG_METHOD_TYPE.algRESPONCE_BACKUP_TASKS, enKARTE_BACKUP_LOG_API_METHOD_STATUS_CODE.oscERROR,
+                                       "バックアップタスクの処理に失敗しました", Err.Description)
         Exit Function
     End Function
 

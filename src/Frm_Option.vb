@@ -266,8 +266,9 @@ ErrHandle:
         Return True
 
         Exit Function
-' Any runtime error, such as CInt overflowing on "99999999999", returns False without a message.
+' Any runtime error, such as CInt overflowing on "99999999999", is shown and returns False.
 ErrHandle:
+        ShowMsg_OnError(Err.Number, Err.Description, System.Reflection.MethodBase.GetCurrentMethod.Name)
         Return False
     End Function
     Private Sub Cmd_OpenFolder1_Click(sender As Object, e As EventArgs) Handles Cmd_OpenFolder1.Click
@@ -336,12 +337,14 @@ ErrHandle:
                 ' The browser window is placed at the top-left corner at 1000 by 800.
                 .pmMvSize_Width = 1000
                 .pmMvSize_Height = 800
-                Call clsOpenChrome.CreateNewProcess_ChromeOpenUrl(Me, wkUrl, wkFileName, 0, True)
+                If clsOpenChrome.CreateNewProcess_ChromeOpenUrl(Me, wkUrl, wkFileName, 0, True) <> enKARTE_BACKUP_CMD_RET_CODE.ocarcSUCCESS Then
+                    MsgBox("Google Chrome (chrome.exe) を起動できません", MsgBoxStyle.Exclamation, "エラーメッセージ")
+                End If
             End With
         End If
 
         Exit Sub
 ErrHandle:
-
+        ShowMsg_OnError(Err.Number, Err.Description, System.Reflection.MethodBase.GetCurrentMethod.Name)
     End Sub
 End Class
