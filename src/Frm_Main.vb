@@ -123,30 +123,30 @@ ErrorHandler:
         Dim strRegData As String = ""
         Dim i As Integer = 1
 
-        For i = 1 To 80
+        For i = 1 To enKARTE_BACKUP_OPTION_ITEM_ID.oiiMAX_INDEX
             strRegData = clsGetRegOption.Get_OptionItemRegData(i)
 
             Select Case i
-                Case 11
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiBELLATRA_SVR_HOST_URL
                     If strRegData = "" Then
                         strRegData = "https://"
                     End If
                     udtKarteBackupOption.strBellatraSvrHostUrl = strRegData
 
-                Case 12
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiBELLATRA_LOGIN_COMPUTER_ID
                     udtKarteBackupOption.strBellatraLoginComputerId = strRegData
 
-                Case 13
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiBELLATRA_MY_PC_IP_ADDRESS
                     udtKarteBackupOption.strBellatraMyPcIpAddress = strRegData
 
-                Case 21
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiBACKUP_FOLDER_PATH
                     udtKarteBackupOption.strBackupFolderPath = strRegData
 
-                Case 31
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiCHROME_PROFILE_FOLDER_PATH
                     udtKarteBackupOption.strChromeProfileFolderPath = strRegData
 
 
-                Case 52
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiOPTION_KARTE_BACKUP_TASK_WATCHING_INTERVAL_SEC
                     If IsNumeric(strRegData) Then
                         udtKarteBackupOption.intBackupWatchingIntervalSec = strRegData
 
@@ -154,7 +154,7 @@ ErrorHandler:
                         udtKarteBackupOption.intBackupWatchingIntervalSec = 600
                     End If
 
-                Case 53
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiOPTION_KARTE_BACKUP_DAY_BEFORE
                     If IsNumeric(strRegData) Then
                         udtKarteBackupOption.intBackupDayBefore = strRegData
 
@@ -176,9 +176,8 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         Dim intCmdRcvTmrSec As Integer = 1
-        Dim intPortNo As Integer = 12051
 
-        Dim soketRcvAddress As New IPEndPoint(IPAddress.Any, intPortNo) 'コマンド受信用ポート
+        Dim soketRcvAddress As New IPEndPoint(IPAddress.Any, cnBELLATRA_KARTE_BACKUP_LINK_UDP_CLIENT_REMORT_PORT_NO) 'コマンド受信用ポート
         With Tmr_UdpCmd
             If intCmdRcvTmrSec > 0 Then .Interval = 1000 * intCmdRcvTmrSec
             .Enabled = True
@@ -315,7 +314,7 @@ ErrorHandler:
             strTestFlag = .Get_SetParamStr("testflag", strRcvStr)        '（非ゼロ値の場合にテスト実行）
 
             intLinkReqType = Get_KarteBackupLinkReqCmdToReqType(strLinkReqCmd)
-            If intLinkReqType = 1 Then
+            If intLinkReqType = enKARTE_BACKUP_LINK_REQUEST_TYPE.rqtPOST_KARTE_BACKUP_TASKS Then
                 intLogMethodType = enKARTE_BACKUP_LOG_METHOD_TYPE.algRESPONCE_BACKUP_TASKS
             End If
         End With
@@ -324,7 +323,7 @@ ErrorHandler:
             intMethodStatus = enKARTE_BACKUP_LOG_API_METHOD_STATUS_CODE.oscERROR
             strApiResultMessage = "バックアップ先フォルダの接続(参照)に失敗しました"
             strReqReceiveApiCallBack = True
-            intBackupFolderErrMode = 1
+            intBackupFolderErrMode = enKARTE_BACKUP_LINK_RESPONCE_ERROR_CODE.recFOLDER_ACCESS_FAILURE
         End If
 
         'LinkLogを保存
@@ -348,7 +347,7 @@ ErrorHandler:
             Return False
         End If
 
-        If intLinkReqType = 1 Then
+        If intLinkReqType = enKARTE_BACKUP_LINK_REQUEST_TYPE.rqtPOST_KARTE_BACKUP_TASKS Then
             With clsBackupTaskFiles
                 intBackupTaskCount = .cmdBackupTaskKarteFiles(strBackupFolderPath, strReqExplinkData)
                 If intBackupTaskCount > 0 Then
@@ -383,7 +382,7 @@ ErrorHandler:
 
         Select Case strPmReqCmd
             Case "post/kartebackuptasks"
-                intRet = 1
+                intRet = enKARTE_BACKUP_LINK_REQUEST_TYPE.rqtPOST_KARTE_BACKUP_TASKS
             Case Else
         End Select
 

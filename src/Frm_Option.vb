@@ -35,30 +35,30 @@ ErrHandle:
 
         ' Every id from 1 to 80 is read, but only the ids handled below reach a control; values
         ' for all other ids are ignored.
-        For iCnt = 1 To 80 '設定値を取得
+        For iCnt = 1 To enKARTE_BACKUP_OPTION_ITEM_ID.oiiMAX_INDEX '設定値を取得
 
             wkItemValue = clsGetRegOption.Get_OptionItemRegData(iCnt)
 
             Select Case iCnt
 
-                Case 11  'AHISサーバーURL
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiBELLATRA_SVR_HOST_URL  'AHISサーバーURL
                     If wkItemValue = "" Then wkItemValue = "https://"
                     Me.Txt_BellatraSvrHostUrl.Text = wkItemValue
 
-                Case 12  'AHISログイン端末ID
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiBELLATRA_LOGIN_COMPUTER_ID  'AHISログイン端末ID
                     Me.Txt_BellatraLoginComputerId.Text = wkItemValue
 
-                Case 13  '連携端末のIPアドレス
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiBELLATRA_MY_PC_IP_ADDRESS  '連携端末のIPアドレス
                     Me.Txt_MyPcAddress.Text = wkItemValue
 
-                Case 21  'バックアップ先フォルダ
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiBACKUP_FOLDER_PATH  'バックアップ先フォルダ
                     Me.Txt_BackupFolderPath.Text = wkItemValue
 
-                Case 31  'ChromeProfile保存先フォルダパス  
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiCHROME_PROFILE_FOLDER_PATH  'ChromeProfile保存先フォルダパス  
                     If wkItemValue = "" Then wkItemValue = "C:\chrome\user9"
                     Me.Txt_ChromeProfilePath.Text = wkItemValue
 
-                Case 52  'バックアップ監視間隔(秒)
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiOPTION_KARTE_BACKUP_TASK_WATCHING_INTERVAL_SEC  'バックアップ監視間隔(秒)
                     If IsNumeric(wkItemValue) Then
                         ' CInt rounds half to even, so a stored "600.5" shows as 600 and "2.5"
                         ' shows as 2.
@@ -69,7 +69,7 @@ ErrHandle:
                         Me.Txt_WatchingIntervalSec.Text = 600
                     End If
 
-                Case 53  'バックアップ抽出期間(～日前)
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiOPTION_KARTE_BACKUP_DAY_BEFORE  'バックアップ抽出期間(～日前)
                     If IsNumeric(wkItemValue) Then
                         Me.Txt_BackupDayBefore.Text = CInt(wkItemValue)
                     Else
@@ -96,40 +96,40 @@ ErrHandle:
 
 
         ' All settings are written as named values under this one key in the current user's hive.
-        wkItemHeder = "HKEY_CURRENT_USER\Software\EvteNor"
+        wkItemHeder = cnAHKRTBAK_REGISTRY_KEY_NAME_MY_APP
         wkItemName = ""
         wkItemValue = ""
 
-        For iCnt = 1 To 80 '設定値を取得
+        For iCnt = 1 To enKARTE_BACKUP_OPTION_ITEM_ID.oiiMAX_INDEX '設定値を取得
             Select Case iCnt
 
-                Case 11  'AHISサーバーURL
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiBELLATRA_SVR_HOST_URL  'AHISサーバーURL
                     wkItemValue = Me.Txt_BellatraSvrHostUrl.Text
                     ' The shared option record is updated along with the registry, yet the user is
                     ' still told to restart before the settings take effect.
                     udtKarteBackupOption.strBellatraSvrHostUrl = wkItemValue
 
-                Case 12  'AHISログイン端末ID
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiBELLATRA_LOGIN_COMPUTER_ID  'AHISログイン端末ID
                     wkItemValue = Me.Txt_BellatraLoginComputerId.Text
                     udtKarteBackupOption.strBellatraLoginComputerId = wkItemValue
 
-                Case 13  '連携端末のIPアドレス
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiBELLATRA_MY_PC_IP_ADDRESS  '連携端末のIPアドレス
                     wkItemValue = Me.Txt_MyPcAddress.Text
                     udtKarteBackupOption.strBellatraMyPcIpAddress = wkItemValue
 
-                Case 21  'バックアップ先フォルダ
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiBACKUP_FOLDER_PATH  'バックアップ先フォルダ
                     wkItemValue = Me.Txt_BackupFolderPath.Text
                     udtKarteBackupOption.strBackupFolderPath = wkItemValue
 
-                Case 31  'ChromeProfile保存先フォルダパス  
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiCHROME_PROFILE_FOLDER_PATH  'ChromeProfile保存先フォルダパス  
                     wkItemValue = Me.Txt_ChromeProfilePath.Text
                     udtKarteBackupOption.strChromeProfileFolderPath = wkItemValue
 
-                Case 52  'バックアップ監視間隔(秒)
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiOPTION_KARTE_BACKUP_TASK_WATCHING_INTERVAL_SEC  'バックアップ監視間隔(秒)
                     wkItemValue = Me.Txt_WatchingIntervalSec.Text
                     udtKarteBackupOption.intBackupWatchingIntervalSec = CInt(wkItemValue)
 
-                Case 53  'バックアップ抽出期間(～日前)
+                Case enKARTE_BACKUP_OPTION_ITEM_ID.oiiOPTION_KARTE_BACKUP_DAY_BEFORE  'バックアップ抽出期間(～日前)
                     wkItemValue = Me.Txt_BackupDayBefore.Text
                     udtKarteBackupOption.intBackupDayBefore = CInt(wkItemValue)
 
