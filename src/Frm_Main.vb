@@ -4,9 +4,6 @@ Imports System.Text
 
 Public Class Frm_Main
 
-    Dim bolManRcvCmdRunTmrStartFlag As Boolean = False
-    Dim strManRcvCmdMsgText As String = ""
-
     Dim colCmdQueueEvents As New List(Of String)
     Dim udpRcvClient As UdpClient = Nothing
 
@@ -219,10 +216,8 @@ ErrorHandler:
         End Try
 
         If bolFromSvr Then
-            bolManRcvCmdRunTmrStartFlag = True
-            strManRcvCmdMsgText = rcvText
             SyncLock colCmdQueueEvents
-                colCmdQueueEvents.Add(strManRcvCmdMsgText)
+                colCmdQueueEvents.Add(rcvText)
             End SyncLock
         End If
 
@@ -233,7 +228,6 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         Dim strRcvStr As String = ""
-        Dim bolRet As Boolean = False
         Dim intCmdSeqNo As Integer = 1
 
         If evteNorStopFlag = True Then
@@ -258,10 +252,6 @@ ErrorHandler:
                 colCmdQueueEvents.Remove(strRcvStr)
             End SyncLock
             intCmdSeqNo = intCmdSeqNo + 1
-
-            If bolRet Then
-                Exit For
-            End If
         Next
 
         evteNorStopFlag = False

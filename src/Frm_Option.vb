@@ -183,14 +183,12 @@ ErrHandle:
             MsgBox("[AHISサーバーURL]が設定されていません", MsgBoxStyle.Exclamation, "エラーメッセージ")
             Me.Txt_BellatraSvrHostUrl.Focus()
             Return False
-            Exit Function
         End If
 
         If Strings.Right(Me.Txt_BellatraSvrHostUrl.Text, 10) <> "/BELLATRA/" Then
             MsgBox("[AHISサーバーURL]の最後は必ず「/BELLATRA/」を設定する必要があります。", MsgBoxStyle.Exclamation, "エラーメッセージ")
             Me.Txt_BellatraSvrHostUrl.Focus()
             Return False
-            Exit Function
         End If
 
         ' Any numeric text passes, including "1.5" or "-2".
@@ -198,21 +196,18 @@ ErrHandle:
             MsgBox("[AHISログイン端末ID]が設定されていません", MsgBoxStyle.Exclamation, "エラーメッセージ")
             Me.Txt_BellatraLoginComputerId.Focus()
             Return False
-            Exit Function
         End If
 
         If Me.Txt_MyPcAddress.Text = "" Then
             MsgBox("[連携端末IPアドレス]が設定されていません", MsgBoxStyle.Exclamation, "エラーメッセージ")
             Me.Txt_MyPcAddress.Focus()
             Return False
-            Exit Function
         End If
 
         If Me.Txt_BackupFolderPath.Text = "" Then
             MsgBox("[バックアップ先フォルダ]が設定されていません", MsgBoxStyle.Exclamation, "エラーメッセージ")
             Me.Txt_BackupFolderPath.Focus()
             Return False
-            Exit Function
         End If
 
         ' The backslash is added before later checks run, so it stays in the field even when
@@ -225,7 +220,6 @@ ErrHandle:
             MsgBox("[プロファイル保存先フォルダ]が設定されていません", MsgBoxStyle.Exclamation, "エラーメッセージ")
             Me.Txt_ChromeProfilePath.Focus()
             Return False
-            Exit Function
         End If
 
         If Strings.Right(Me.Txt_ChromeProfilePath.Text, 1) <> "\" Then
@@ -236,7 +230,6 @@ ErrHandle:
             MsgBox("[フォルダ監視間隔]が設定されていません", MsgBoxStyle.Exclamation, "エラーメッセージ")
             Me.Txt_WatchingIntervalSec.Focus()
             Return False
-            Exit Function
         Else
             ' CInt rounds first, so "29.5" becomes 30 and is accepted; 30 is the lowest value that
             ' passes.
@@ -244,7 +237,6 @@ ErrHandle:
                 MsgBox("[フォルダ監視間隔]に30秒以下の数値は設定できません", MsgBoxStyle.Exclamation, "エラーメッセージ")
                 Me.Txt_WatchingIntervalSec.Focus()
                 Return False
-                Exit Function
             End If
         End If
 
@@ -252,20 +244,17 @@ ErrHandle:
             MsgBox("[抽出期間(～日前)]が設定されていません", MsgBoxStyle.Exclamation, "エラーメッセージ")
             Me.Txt_BackupDayBefore.Focus()
             Return False
-            Exit Function
         Else
             ' At least one day back is required.
             If CInt(Me.Txt_BackupDayBefore.Text) < 1 Then
                 MsgBox("[抽出期間(～日前)]に「1」以下の値は設定できません", MsgBoxStyle.Exclamation, "エラーメッセージ")
                 Me.Txt_BackupDayBefore.Focus()
                 Return False
-                Exit Function
             End If
         End If
 
         Return True
 
-        Exit Function
 ' Any runtime error, such as CInt overflowing on "99999999999", is shown and returns False.
 ErrHandle:
         ShowMsg_OnError(Err.Number, Err.Description, System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -275,11 +264,9 @@ ErrHandle:
         On Error GoTo ErrHandle
 
         ' Both browse buttons share one dialog, so it opens at whichever path was picked last.
-        Dim _FolderBrowserDialog1 As FolderBrowserDialog = Me.FolderBrowserDialog1
-        If _FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
-            Me.Txt_BackupFolderPath.Text = _FolderBrowserDialog1.SelectedPath
+        If Me.FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
+            Me.Txt_BackupFolderPath.Text = Me.FolderBrowserDialog1.SelectedPath
         End If
-        _FolderBrowserDialog1 = Nothing
 
         Exit Sub
 ' Errors from the folder dialog are swallowed without a message.
@@ -307,11 +294,9 @@ ErrHandle:
     Private Sub Cmd_OpenFolder2_Click(sender As Object, e As EventArgs) Handles Cmd_OpenFolder2.Click
         On Error GoTo ErrHandle
 
-        Dim _FolderBrowserDialog1 As FolderBrowserDialog = Me.FolderBrowserDialog1
-        If _FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
-            Me.Txt_ChromeProfilePath.Text = _FolderBrowserDialog1.SelectedPath
+        If Me.FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then
+            Me.Txt_ChromeProfilePath.Text = Me.FolderBrowserDialog1.SelectedPath
         End If
-        _FolderBrowserDialog1 = Nothing
 
         Exit Sub
 ErrHandle:

@@ -159,11 +159,9 @@ Frm_Load_Err:
   Public Sub Pause_Run(ByVal sngWaitSec As Single)
     On Error GoTo InternalError
 
-    Dim sw As Stopwatch = Stopwatch.StartNew()
     ' Seconds become whole milliseconds, e.g. 1.5 gives 1500 and 0.0004 gives 0. A value rounding
     ' to -1 waits forever; other negatives raise and are ignored.
     System.Threading.Thread.Sleep(CInt(sngWaitSec * 1000))
-    sw.Stop()
 
     Exit Sub
 
@@ -199,11 +197,9 @@ ShowMsg_OnError_Err:
 
     strDirectoryPath = System.Environment.GetFolderPath(Environment.SpecialFolder.UserProfile)
 
-    Dim searchMode As String = "Downloads"
-
     ' The Downloads folder under the user's profile, e.g. C:\Users\name\Downloads, wherever the
     ' Documents folder lives. On any error the result is Nothing.
-    Return IO.Path.Combine(strDirectoryPath, searchMode)
+    Return IO.Path.Combine(strDirectoryPath, "Downloads")
 
 ExceptErr:
 
