@@ -8,7 +8,7 @@ Public Class Frm_Main
     Dim udpRcvClient As UdpClient = Nothing
 
     Dim clsGetRegOption As New Cls_GetRegistOption
-    Dim clsUpdRcvCmd As New Cls_UdpRcvCmd
+    Dim clsUdpRcvCmd As New Cls_UdpRcvCmd
     Dim clsBackupTaskFiles As New Cls_KarteBackupTasks
     Dim clsUpdPatch As New Cls_UpdatePatch
 
@@ -276,7 +276,7 @@ ErrorHandler:
         Dim strBackupFolderPath As String = ""
 
         Dim strApiResultMessage As String = ""
-        Dim strReqReceiveApiCallBack As Boolean = False
+        Dim bolReqReceiveApiCallBack As Boolean = False
 
         Dim intLogMethodType As Integer = 0
 
@@ -296,7 +296,7 @@ ErrorHandler:
             strBackupFolderPath = .strBackupFolderPath
         End With
 
-        With clsUpdRcvCmd
+        With clsUdpRcvCmd
             strReqExplinkData = .Get_SetParamStr("explinkdata", strRcvStr) 'カルテバックアップデータ送信指示データ(カンマ区切り)
             strLinkReqCmd = .Get_SetParamStr("linkreqcmd", strRcvStr)    '操作コマンド
             strCompId = .Get_SetParamStr("lgcompid", strRcvStr)           'ログイン先の医療機関ID
@@ -312,7 +312,7 @@ ErrorHandler:
         If Check_BackupFolderPath(strBackupFolderPath) = "" Then
             intMethodStatus = enKARTE_BACKUP_LOG_API_METHOD_STATUS_CODE.oscERROR
             strApiResultMessage = "バックアップ先フォルダの接続(参照)に失敗しました"
-            strReqReceiveApiCallBack = True
+            bolReqReceiveApiCallBack = True
             intBackupFolderErrMode = enKARTE_BACKUP_LINK_RESPONCE_ERROR_CODE.recFOLDER_ACCESS_FAILURE
         End If
 
@@ -329,7 +329,7 @@ ErrorHandler:
             .dtLog_ApiUpDateTime(i) = dtApiUpdateDataTime
         End With
 
-        If strReqReceiveApiCallBack = True Then
+        If bolReqReceiveApiCallBack = True Then
             If strTestFlag = "true" Then
                 MsgBox("バックアップ連携タスクの送受信が実行されました (※エラーログを確認してください)", MsgBoxStyle.Information, "受信確認メッセージ")
             End If
@@ -385,19 +385,19 @@ ErrorHandler:
 
     Private Function Check_BackupFolderPath(strPmFolderPath As String) As String
         On Error GoTo ErrorHandler
-        Dim strWork1 As String = ""
+        Dim strFolderPath As String = ""
 
-        strWork1 = strPmFolderPath
+        strFolderPath = strPmFolderPath
 
-        If Strings.Right(strWork1, 1) = "\" Then
-            strWork1 = Strings.Left(strWork1, Len(strWork1) - 1)
+        If Strings.Right(strFolderPath, 1) = "\" Then
+            strFolderPath = Strings.Left(strFolderPath, Len(strFolderPath) - 1)
         End If
 
-        If Dir(strWork1, vbDirectory) = "" Then
+        If Dir(strFolderPath, vbDirectory) = "" Then
             Return ""
 
         Else
-            Return strWork1
+            Return strFolderPath
         End If
 
 ErrorHandler:

@@ -308,21 +308,21 @@ ErrHandle:
         On Error GoTo ErrHandle
 
         Dim wkFileName As String
-        Dim wkUrl As String
+        Dim wkProfilePath As String
 
         wkFileName = ""
 
         ' This path is taken straight from the text box, without the validation or trailing
         ' backslash that OK applies.
-        wkUrl = Me.Txt_ChromeProfilePath.Text
-        If wkUrl <> "" Then
+        wkProfilePath = Me.Txt_ChromeProfilePath.Text
+        If wkProfilePath <> "" Then
             With clsOpenChrome
                 .pmMvSize_X = 0
                 .pmMvSize_Y = 0
                 ' The browser window is placed at the top-left corner at 1000 by 800.
                 .pmMvSize_Width = 1000
                 .pmMvSize_Height = 800
-                If clsOpenChrome.CreateNewProcess_ChromeOpenUrl(Me, wkUrl, wkFileName, 0, True) <> enKARTE_BACKUP_CMD_RET_CODE.ocarcSUCCESS Then
+                If .CreateNewProcess_ChromeOpenUrl(Me, wkProfilePath, wkFileName, 0, True) <> enKARTE_BACKUP_CMD_RET_CODE.ocarcSUCCESS Then
                     MsgBox("Google Chrome (chrome.exe) を起動できません", MsgBoxStyle.Exclamation, "エラーメッセージ")
                 End If
             End With
